@@ -41,51 +41,54 @@ Public Class Form1
             CurFields = parser.ReadFields
             ' The header is checked before either output file is created, so a rejected file
             ' leaves nothing behind.
-            If CurFields(0) <> "TOTAL LAP" Then
+            If CurFields Is Nothing OrElse CurFields(0) <> "TOTAL LAP" Then
                 Return False
             End If
             ' Append is False, so existing _log and _lap files are overwritten.
             LogWriter = New IO.StreamWriter(DirName & "\" & LogName & "_log.csv", False, System.Text.Encoding.GetEncoding("shift_jis"))
             LapWriter = New IO.StreamWriter(DirName & "\" & LogName & "_lap.csv", False, System.Text.Encoding.GetEncoding("shift_jis"))
-            ' Total, best and average lap are column 1 of the first three rows; the fourth row is
-            ' read and discarded.
-            TotalLap = CurFields(1)
-            CurFields = parser.ReadFields
-            BestLap = CurFields(1)
-            CurFields = parser.ReadFields
-            AveLap = CurFields(1)
-            CurFields = parser.ReadFields
-
-            'Write Log
-            LogWriter.Write("LOG NAME,D00,LOG-DATA" & vbCrLf)
-            LogWriter.Write("SAMPLING INTERVAL(sec),0.05" & vbCrLf)
-            LogWriter.Write("REC TIME,ST(%),TH(%),RPM,VOLT(V),TEMP1(C),TEMP2(C),LAP" & vbCrLf)
-            'Write Lap
-            LapWriter.Write("LOG NAME,D00,LOG-DATA" & vbCrLf)
-            LapWriter.Write("TOTAL," & TotalLap & vbCrLf)
-            LapWriter.Write("BEST LAP," & BestLap & vbCrLf)
-            LapWriter.Write("AVERAGE LAP," & AveLap & vbCrLf)
-            LapWriter.Write("" & vbCrLf)
-            LapWriter.Write("LAP,LAP TIME" & vbCrLf)
-
-            While parser.EndOfData() = False
+            Try
+                ' Total, best and average lap are column 1 of the first three rows; the fourth row is
+                ' read and discarded.
+                TotalLap = CurFields(1)
                 CurFields = parser.ReadFields
-                If CurFields(0) <> "" Then
-                    ' Drops the one-character prefix of the lap marker, so "L003" becomes "003"
-                    ' and the lap file gets CInt("003") = 3. CurLap then stays on every following
-                    ' row whose first field is empty.
-                    CurLap = CurFields(0).Substring(1)
-                    'Write Lap
-                    If CurFields(0) <> "L000" Then
-                        LapWriter.Write(CInt(CurLap).ToString & "," & CurFields(1) & vbCrLf)
-                    End If
-                End If
-                'Write Log
-                LogWriter.Write(CurFields(2) & "," & CurFields(3) & "," & CurFields(4) & "," & CurFields(5) & "," & CurFields(6) & "," & CurFields(7) & "," & CurFields(8) & "," & CurLap & vbCrLf)
-            End While
+                BestLap = CurFields(1)
+                CurFields = parser.ReadFields
+                AveLap = CurFields(1)
+                CurFields = parser.ReadFields
 
-            LogWriter.Close()
-            LapWriter.Close()
+                'Write Log
+                LogWriter.Write("LOG NAME,D00,LOG-DATA" & vbCrLf)
+                LogWriter.Write("SAMPLING INTERVAL(sec),0.05" & vbCrLf)
+                LogWriter.Write("REC TIME,ST(%),TH(%),RPM,VOLT(V),TEMP1(C),TEMP2(C),LAP" & vbCrLf)
+                'Write Lap
+                LapWriter.Write("LOG NAME,D00,LOG-DATA" & vbCrLf)
+                LapWriter.Write("TOTAL," & TotalLap & vbCrLf)
+                LapWriter.Write("BEST LAP," & BestLap & vbCrLf)
+                LapWriter.Write("AVERAGE LAP," & AveLap & vbCrLf)
+                LapWriter.Write("" & vbCrLf)
+                LapWriter.Write("LAP,LAP TIME" & vbCrLf)
+
+                While parser.EndOfData() = False
+                    CurFields = parser.ReadFields
+                    If CurFields(0) <> "" Then
+                        ' Drops the one-character prefix of the lap marker, so "L003" becomes "003"
+                        ' and the lap file gets CInt("003") = 3. CurLap then stays on every following
+                        ' row whose first field is empty.
+                        CurLap = CurFields(0).Substring(1)
+                        'Write Lap
+                        If CurFields(0) <> "L000" Then
+                            LapWriter.Write(CInt(CurLap).ToString & "," & CurFields(1) & vbCrLf)
+                        End If
+                    End If
+                    'Write Log
+                    LogWriter.Write(CurFields(2) & "," & CurFields(3) & "," & CurFields(4) & "," & CurFields(5) & "," & CurFields(6) & "," & CurFields(7) & "," & CurFields(8) & "," & CurLap & vbCrLf)
+                End While
+
+            Finally
+                LogWriter.Close()
+                LapWriter.Close()
+            End Try
         End Using
 
         Return True
